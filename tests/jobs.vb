@@ -24,7 +24,7 @@ Public Class jobs
     ' A mouse click on a check box: InvokeOnClick is open only to a Control.
     Private Class mouse
         Inherits Control
-        Shared Sub click(ByVal c As Control)
+        Shared Sub clicks(ByVal c As Control)
             Call New mouse().InvokeOnClick(c, EventArgs.Empty)
         End Sub
     End Class
@@ -99,7 +99,7 @@ Public Class jobs
     <Fact>
     Public Sub store_evaluates_then_fills_slot()
         start()
-        mouse.click(mem.memsto)
+        mouse.clicks(mem.memsto)
         calc.expression.Text = "2+3*4"
         mem.C.PerformClick()
         Assert.Equal("14", mem.valc.ToString())
@@ -110,7 +110,7 @@ Public Class jobs
     Public Sub store_leaves_slot_when_expression_empty_or_unreadable()
         start()
         mem.valc = New Number(7)
-        mouse.click(mem.memsto)
+        mouse.clicks(mem.memsto)
         calc.expression.Text = ""
         mem.C.PerformClick()
         Assert.Equal("7", mem.valc.ToString())
@@ -124,7 +124,7 @@ Public Class jobs
     Public Sub add_to_slot()
         start()
         mem.valc = New Number(10)
-        mouse.click(mem.memadd)
+        mouse.clicks(mem.memadd)
         calc.expression.Text = "3/2"
         mem.C.PerformClick()
         Assert.Equal("11.5", mem.valc.ToString())
@@ -135,7 +135,7 @@ Public Class jobs
     Public Sub subtract_from_slot()
         start()
         mem.valc = New Number(10)
-        mouse.click(mem.memsub)
+        mouse.clicks(mem.memsub)
         calc.expression.Text = "3/2"
         mem.C.PerformClick()
         Assert.Equal("8.5", mem.valc.ToString())
@@ -146,12 +146,12 @@ Public Class jobs
     Public Sub each_slot_letter_reads_its_own_slot()
         start()
         Dim slots As Button() = {mem.A, mem.B, mem.C, mem.D, mem.E, mem.F, mem.M, mem.X, mem.Y}
-        mouse.click(mem.memsto)
+        mouse.clicks(mem.memsto)
         For i As Integer = 0 To 8
             calc.expression.Text = CStr(i + 1)
             slots(i).PerformClick()
         Next
-        mouse.click(mem.memsto)
+        mouse.clicks(mem.memsto)
         For i As Integer = 0 To 8
             Assert.Equal(CStr(i + 1), eval(slots(i).Text))
         Next
@@ -201,14 +201,14 @@ Public Class jobs
     Public Sub mode_boxes_act_as_one_choice()
         start()
         Dim mode = Function() {mem.memsto.Checked, mem.memadd.Checked, mem.memsub.Checked}
-        mouse.click(mem.memsto)
-        mouse.click(mem.memadd)
+        mouse.clicks(mem.memsto)
+        mouse.clicks(mem.memadd)
         Assert.Equal({False, True, False}, mode())
-        mouse.click(mem.memsub)
+        mouse.clicks(mem.memsub)
         Assert.Equal({False, False, True}, mode())
-        mouse.click(mem.memsto)
+        mouse.clicks(mem.memsto)
         Assert.Equal({True, False, False}, mode())
-        mouse.click(mem.memsto)
+        mouse.clicks(mem.memsto)
         Assert.Equal({False, False, False}, mode())
     End Sub
 
