@@ -136,7 +136,6 @@ Public Class memory
     End Sub
     Private Sub viewall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles viewall.Click
         calculator.comment.Text = ""
-        Dim str As String = Convert.ToString(vala)
         MsgBox(A.Text & "=" & Convert.ToString(vala) & Environment.NewLine & B.Text & "=" & Convert.ToString(valb) & Environment.NewLine & C.Text & "=" & Convert.ToString(valc) & Environment.NewLine & D.Text & "=" & Convert.ToString(vald) _
         & Environment.NewLine & Me.E.Text & "=" & Convert.ToString(vale) & Environment.NewLine & F.Text & "=" & Convert.ToString(valf) & Environment.NewLine & M.Text & "=" & Convert.ToString(valm) & Environment.NewLine & X.Text & "=" _
         & Convert.ToString(valx) & Environment.NewLine & Y.Text & "=" & Convert.ToString(valy) & Environment.NewLine)
